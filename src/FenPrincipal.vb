@@ -427,7 +427,7 @@ Partial Friend Class FenPrincipal
 
         NumTypeCartes = CStr(Type)
 
-        EcritInit("TypeCartes", NumTypeCartes)
+        EcritInit("TypeCarte", NumTypeCartes)
         RepCartes = LitInit("RepCartes") + "\J" + NumTypeCartes + "\"
 
         AffImgType()

@@ -38,7 +38,6 @@ Friend Class FenTapis
 		NbParties = ScoresReuss(0, ModObveVex.NumReuss)
 		NbGagnees = ScoresReuss(1, ModObveVex.NumReuss)
 		NbEnPiles = ScoresReuss(2, ModObveVex.NumReuss)
-		TempEcoule = ScoresReuss(3, ModObveVex.NumReuss)
 		' Rows 4 to 7 of the scores hold the window bounds, and they are saved again on close.
 		Me.Top = ScoresReuss(4, ModObveVex.NumReuss)
 		Me.Left = ScoresReuss(5, ModObveVex.NumReuss)
@@ -487,8 +486,8 @@ Friend Class FenTapis
 				NbGagnees = NbGagnees + 1
 			End If
 			
-			NbEnPiles = NbEnPiles + (NbEnPiles / NbJeux / NbCartesParJeux * 100)
-			TempEcoule = TempEcoule + TempEcoule
+			NbEnPiles = ScoresReuss(2, ModObveVex.NumReuss) + (NbEnPiles / NbJeux / NbCartesParJeux * 100)
+			TempEcoule = ScoresReuss(3, ModObveVex.NumReuss) + TempEcoule
 			NbParties = NbParties + 1
 			
 			ScoresReuss(0, ModObveVex.NumReuss) = NbParties
