@@ -334,7 +334,7 @@ Partial Friend Class FenPrincipal
     End Sub
 
 
-    Private Sub ChkAnnulation_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ChkAnnulation.CheckStateChanged
+    Private Sub ChkAnnulation_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ChkAnnulation.CheckStateChanged, ChkAnnulation.CheckedChanged
 
         If ChkAnnulation.Checked Then
             ' 255 when undo is allowed, 0 when it is not.
