@@ -290,13 +290,15 @@ Friend Class FenVersion
 
             TexteFichier.Width = Me.Width - TexteFichier.Location.X - 30
 
-            Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.SizableToolWindow
+            ' Under Mono every assignment of the border style resizes the window, which would
+            ' raise this event again without end.
+            If Me.FormBorderStyle <> FormBorderStyle.SizableToolWindow Then Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.SizableToolWindow
 
         Else
 
             Me.Width = TexteFichier.Location.X + 10
 
-            Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+            If Me.FormBorderStyle <> FormBorderStyle.FixedDialog Then Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
 
         End If
 

@@ -51,16 +51,24 @@ Friend Module Outils
     End Function
 
     ''' <summary>
-    ''' Starts the main window again in the current data folder, as a new start of the program.
+    ''' Starts the main window again in the current data folder, as a new start of the program;
+    ''' Dialogue answers a dialog that opens at start.
     ''' </summary>
-    Public Function Redemarre() As ObveVex.FenPrincipal
+    Public Function Redemarre(Optional Dialogue As Action(Of Form) = Nothing) As ObveVex.FenPrincipal
         FermeTout()
+        If Dialogue IsNot Nothing Then RepondDialogue(Dialogue)
         Principale().Show()
         Application.DoEvents()
         Return Principale()
     End Function
 
+    Private ReadOnly Minuteurs As New List(Of Timer)
+
     Public Sub FermeTout()
+        For Each Minuteur As Timer In Minuteurs
+            Minuteur.Dispose()
+        Next
+        Minuteurs.Clear()
         For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
             F.Dispose()
         Next
@@ -92,6 +100,7 @@ Friend Module Outils
     Public Sub RepondDialogue(Reponse As Action(Of Form))
         Dim Avant As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList()
         Dim Minuteur As New Timer With {.Interval = 100}
+        Minuteurs.Add(Minuteur)
         AddHandler Minuteur.Tick, Sub()
                                       For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
                                           If Not Avant.Contains(F) AndAlso F.Modal AndAlso F.Visible Then
