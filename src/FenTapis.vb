@@ -246,8 +246,9 @@ Friend Class FenTapis
 		PicTemp.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
 		ModObveVex.AfficheCarte(PicTemp, "C", 1)
 		' The height-to-width ratio is taken from the natural size of a card image, so cards keep
-		' their proportions at any width.
-		HauteurLargeur = PicTemp.Height / PicTemp.Width
+		' their proportions at any width. The image's own size is read, since Mono does not size an
+		' AutoSize picture that is on no form.
+		HauteurLargeur = PicTemp.Image.Height / PicTemp.Image.Width
 		PicTemp.Dispose()
 		HauteurCarte = CInt(LargeurCarte * HauteurLargeur)
 		For iCpt As Integer = 0 To (NbPiles + NbTas - 1)

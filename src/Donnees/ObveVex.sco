@@ -13,7 +13,7 @@
 0²0²0²0²20²20²680²800²Quatre colonnes et une de réserve
 0²0²0²0²20²20²600²800²Treize par pile
 0²0²0²0²20²20²600²800²Huit cellules
-0²0²0²0²20²20²600²800²Six colonnes
+0²0²0²0²20²20²760²800²Six colonnes
 0²0²0²0²20²20²600²800²Quatre cellules, rois seuls
 0²0²0²0²20²20²600²800²Yukon
 0²0²0²0²20²20²680²800²Paires sur seize paquets
@@ -28,11 +28,11 @@
 0²0²0²0²20²20²600²800²Araignée à huit colonnes, deux couleurs
 0²0²0²0²20²20²600²800²Araignée à huit colonnes, quatre couleurs
 0²0²0²0²20²20²600²800²Scorpion à sept colonnes de six
-0²0²0²0²20²20²600²800²Pingouin
+0²0²0²0²20²20²860²700²Pingouin
 0²0²0²0²20²20²600²800²Golf circulaire avec réserve
-0²0²0²0²20²20²600²800²Scorpion
+0²0²0²0²20²20²760²800²Scorpion
 0²0²0²0²20²20²600²800²Araignette
-0²0²0²0²20²20²680²800²Tas par valeur
-0²0²0²0²20²20²680²800²Hexagone
+0²0²0²0²20²20²720²800²Tas par valeur
+0²0²0²0²20²20²760²800²Hexagone
 0²0²0²0²20²20²600²800²Réserve de douze
-0²0²0²0²20²20²680²800²Monte-Carlo
+0²0²0²0²20²20²720²800²Monte-Carlo
