@@ -7,11 +7,15 @@ Imports ObveVex.ModObveVex
 Friend Module Parties
 
     ''' <summary>
-    ''' Starts the main window, selects the game, seeds the shuffle and opens the game window
-    ''' with Jouer.
+    ''' Starts the main window, selects the game, sets its first four scores, seeds the shuffle
+    ''' and opens the game window with Jouer.
     ''' </summary>
-    Public Function Partie(Jeu As Integer, Optional Graine As Integer = 1, Optional Annulation As Boolean = True) As ObveVex.FenTapis
-        Dim F = Demarre("Reussite=" & Jeu, "Annulation=" & If(Annulation, "1", "0"))
+    Public Function Partie(Jeu As Integer, Optional Graine As Integer = 1, Optional Annulation As Boolean = True, Optional Scores() As Integer = Nothing) As ObveVex.FenTapis
+        Dim F = Demarre("Reussite=" & Jeu, "Annulation=1")
+        F.ChkAnnulation.Checked = Annulation
+        For Rang As Integer = 0 To If(Scores Is Nothing, -1, 3)
+            ScoresReuss(Rang, Jeu) = Scores(Rang)
+        Next
         Rnd(-1)
         Randomize(Graine)
         Evenement(F.BtnJouer, "Click")
@@ -45,6 +49,43 @@ Friend Module Parties
         Souris(C, "Down", MouseButtons.Left, 5, 3)
         Souris(C, "Move", MouseButtons.Left, 5 + X - C.Left, 3 + Y - C.Top)
         Souris(C, "Up", MouseButtons.Left, 5, 3)
+    End Sub
+
+    ''' <summary>
+    ''' The picture of the top card of a tas ("T"), pile ("P") or column ("C").
+    ''' </summary>
+    Public Function Sommet(Zone As String, N As Integer) As Integer
+        Select Case Zone
+            Case "T" : Return CartesTas(N, NbCartesTas(N)).Pic
+            Case "P" : Return CartesPiles(N, NbCartesPiles(N)).Pic
+            Case Else : Return CartesColonnes(N, NbCartesColonnes(N)).Pic
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' The point to drop a card on the top of a zone, or on its place when it is empty.
+    ''' </summary>
+    Public Function Dessus(Zone As String, N As Integer) As Point
+        Dim Nombre As Integer = If(Zone = "C", NbCartesColonnes(N), 1)
+        Return Position(Tuple.Create(Zone, N, Math.Max(Nombre, 1)))
+    End Function
+
+    Public Sub DepotSur(Pic As Integer, Zone As String, N As Integer)
+        Dim Point = Dessus(Zone, N)
+        Glisse(Pic, Point.X, Point.Y)
+    End Sub
+
+    ''' <summary>
+    ''' Gives the card at row Ligne of a column the value and suit that a test needs, face up.
+    ''' </summary>
+    Public Sub Pose(Colonne As Integer, Ligne As Integer, Valeur As Integer, Couleur As String)
+        CartesColonnes(Colonne, Ligne).Valeur = Valeur
+        CartesColonnes(Colonne, Ligne).Couleur = Couleur
+        CartesColonnes(Colonne, Ligne).Marque = 1
+    End Sub
+
+    Public Sub PoseSommet(Colonne As Integer, Valeur As Integer, Couleur As String)
+        Pose(Colonne, NbCartesColonnes(Colonne), Valeur, Couleur)
     End Sub
 
     ''' <summary>
