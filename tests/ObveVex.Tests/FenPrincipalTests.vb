@@ -101,16 +101,14 @@ Public Class FenPrincipalTests
     <Fact>
     Public Sub Les_clics_sur_le_tapis_et_les_nombres_ouvrent_le_choix_de_couleur()
         Dim F = Demarre()
-        RepondDialogue(Sub(D)
-                           F.ChoixCouleur.Color = Color.Purple
-                           D.DialogResult = DialogResult.OK
-                       End Sub)
+        Dim Choisit = Sub(Couleur As Color) RepondDialogue(Sub(D)
+                                                               F.ChoixCouleur.Color = Couleur
+                                                               D.DialogResult = DialogResult.OK
+                                                           End Sub)
+        Choisit(Color.Purple)
         Souris(F.Tapis, "Click", MouseButtons.Left, 200, 200)
         Assert.Equal(Color.Purple.ToArgb(), F.Tapis.BackColor.ToArgb())
-        RepondDialogue(Sub(D)
-                           F.ChoixCouleur.Color = Color.Orange
-                           D.DialogResult = DialogResult.OK
-                       End Sub)
+        Choisit(Color.Orange)
         Souris(F.LblNbr2, "Click", MouseButtons.Left, 5, 5)
         Assert.Equal(Color.Orange.ToArgb(), F.LblNbr3.ForeColor.ToArgb())
         Repond(DialogResult.Cancel)
