@@ -83,6 +83,16 @@ Public Class FenPrincipalTests
         Assert.Equal(0, NbAnnulations)
     End Sub
 
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub Afficher_les_compteurs_montre_ou_cache_le_nombre_de_cartes_du_talon(Compteurs As Boolean)
+        Dim F = Demarre("Reussite=1", "Compteurs=" & If(Compteurs, "1", "0"))
+        Evenement(F.BtnJouer, "Click")
+        Assert.Equal(Compteurs, TxtNbr(0).Visible)
+        Assert.Equal("104", TxtNbr(0).Text)
+    End Sub
+
     <Fact>
     Public Sub Les_clics_sur_le_dos_et_les_faces_changent_d_image_et_sont_gardes()
         Dim F = Demarre()
@@ -123,11 +133,12 @@ End Class
 ''' </summary>
 Public Class QuitterTests
 
-    Private Shared Sub Xdotool(Arguments As String)
-        Using P = Process.Start(New ProcessStartInfo("xdotool", Arguments) With {.UseShellExecute = False})
+    Private Shared Function Xdotool(Arguments As String) As Integer
+        Using P = Process.Start(New ProcessStartInfo("xdotool", Arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True})
             P.WaitForExit()
+            Return P.ExitCode
         End Using
-    End Sub
+    End Function
 
     <Fact>
     Public Sub Quitter_enregistre_options_scores_et_reglages_et_le_demarrage_suivant_les_montre()
@@ -146,7 +157,11 @@ Public Class QuitterTests
             .UseShellExecute = False, .WorkingDirectory = Dossier}
         Info.EnvironmentVariables("MONO_IOMAP") = "all"
         Using Programme = Process.Start(Info)
-            Threading.Thread.Sleep(6000)
+            For Essai As Integer = 1 To 60
+                If Xdotool("search --name ""^37 """) = 0 Then Exit For
+                Threading.Thread.Sleep(500)
+            Next
+            Threading.Thread.Sleep(1000)
             Xdotool($"mousemove {Annul.X} {Annul.Y} click 1")
             Threading.Thread.Sleep(500)
             Xdotool($"mousemove {Entete.X} {Entete.Y} click 1")
