@@ -82,7 +82,8 @@ Module Communs
         Langages = Split(Lignes(0), "²")
         Messages.Clear()
         For I As Integer = 1 To UBound(Lignes)
-            Messages(Split(Lignes(I), "²")(0)) = Split(Lignes(I), "²")
+            Dim Ligne() As String = Split(Lignes(I), "²")
+            Messages(Ligne(0)) = Ligne
         Next
     End Sub
 

@@ -336,6 +336,7 @@ Partial Friend Class FenPrincipal
 
     Private Sub ChkAnnulation_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ChkAnnulation.CheckStateChanged, ChkAnnulation.CheckedChanged
 
+        ' CheckedChanged too: under Mono, setting Checked from the saved setting raises only that.
         If ChkAnnulation.Checked Then
             ' 255 when undo is allowed, 0 when it is not.
             NbAnnulations = 255
