@@ -11,7 +11,7 @@ Public Class FenReglesTests
                 Assert.Contains("R" & Jeu & "-" & Langue, Lignes)
             Next
         Next
-        Assert.StartsWith("Sept colonnes de cinq", ReglesReuss(6))
+        Assert.StartsWith("Sept colonnes de cinq cartes visibles et une carte sur la pile." & vbCrLf & "Une carte du dessus", ReglesReuss(6))
     End Sub
 
     <Fact>
