@@ -254,7 +254,8 @@ Friend Class FenTapis
 		For iCpt As Integer = 0 To (NbPiles + NbTas - 1)
 			TxtNbr(iCpt).Width = LargeurCarte
 			TxtNbr(iCpt).Font = Taille(Intervalle * 3)
-			TxtNbr(iCpt).Height = CInt(TxtNbr(iCpt).Font.GetHeight)
+			' One line of digits as it is drawn: Mono's Label draws no line that does not fit whole.
+			TxtNbr(iCpt).Height = TextRenderer.MeasureText("0", TxtNbr(iCpt).Font).Height
 		Next iCpt 
 	End Sub
 	

@@ -93,6 +93,32 @@ Public Class FenPrincipalTests
         Assert.Equal("104", TxtNbr(0).Text)
     End Sub
 
+    ''' <summary>
+    ''' Whether a label draws its text: Mono's Label draws no line that does not fit whole in it.
+    ''' </summary>
+    Private Shared Function Dessine(Etiquette As Label) As Boolean
+        Using Image As New Bitmap(Etiquette.Width, Etiquette.Height)
+            Etiquette.DrawToBitmap(Image, New Rectangle(Point.Empty, Etiquette.Size))
+            For X As Integer = 0 To Image.Width - 1
+                For Y As Integer = 0 To Image.Height - 1
+                    If Image.GetPixel(X, Y).ToArgb() = Etiquette.ForeColor.ToArgb() Then Return True
+                Next
+            Next
+        End Using
+        Return False
+    End Function
+
+    <Fact>
+    Public Sub Les_compteurs_se_dessinent_a_la_taille_de_depart_et_apres_un_redimensionnement()
+        Dim F = Demarre("Reussite=3", "Compteurs=1")
+        Evenement(F.BtnJouer, "Click")
+        Distribue()
+        Assert.Equal({"24", "0"}, {TxtNbr(0).Text, TxtNbr(1).Text})
+        Assert.True(Dessine(TxtNbr(0)) And Dessine(TxtNbr(1)))
+        Tapis().Width = 700
+        Assert.True(Dessine(TxtNbr(0)))
+    End Sub
+
     <Fact>
     Public Sub Les_clics_sur_le_dos_et_les_faces_changent_d_image_et_sont_gardes()
         Dim F = Demarre()

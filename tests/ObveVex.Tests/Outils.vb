@@ -43,6 +43,8 @@ Friend Module Outils
     ''' </summary>
     Public Function Demarre(ParamArray Reglages() As String) As ObveVex.FenPrincipal
         FermeTout()
+        ' Text drawn as in the program, whose start (My.Application) sets this.
+        Application.SetCompatibleTextRenderingDefault(False)
         NouveauDossier(Reglages)
         Dim F As ObveVex.FenPrincipal = Principale()
         F.Show()
