@@ -502,9 +502,10 @@ Friend Class FenTapis
 		ScoresReuss(5, ModObveVex.NumReuss) = Me.Left
 		ScoresReuss(6, ModObveVex.NumReuss) = Me.Height
 		ScoresReuss(7, ModObveVex.NumReuss) = Me.Width
+		' Shown before the list is updated: Mono drops the list's headers when it sorts while hidden.
+		FenPrincipal.Show()
 		ModObveVex.MajListeReuss()
 		TempEcoule = 0
-		FenPrincipal.Show()
 	End Sub
 	
 	Private Sub Timer_RenamedTick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Chrono.Tick

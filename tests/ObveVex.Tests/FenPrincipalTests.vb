@@ -173,6 +173,7 @@ Public Class QuitterTests
         Dim Annul = F.ChkAnnulation.PointToScreen(New Point(8, F.ChkAnnulation.Height \ 2))
         Dim Entete = F.LstReuss.PointToScreen(New Point(40, 8))
         Dim Quitter = F.BtnQuitter.PointToScreen(New Point(F.BtnQuitter.Width \ 2, F.BtnQuitter.Height \ 2))
+        Dim Jouer = F.BtnJouer.PointToScreen(New Point(F.BtnJouer.Width \ 2, F.BtnJouer.Height \ 2))
         FermeTout()
         Dim Dossier = Environment.CurrentDirectory
         Dim Scores = IO.File.ReadAllText("ObveVex.sco").Split({vbCrLf}, StringSplitOptions.None)
@@ -187,6 +188,11 @@ Public Class QuitterTests
                 If Xdotool("search --name ""^37 """) = 0 Then Exit For
                 Threading.Thread.Sleep(500)
             Next
+            Threading.Thread.Sleep(1000)
+            ' A game opened and closed first: the list's headers must still take the click.
+            Xdotool($"mousemove {Jouer.X} {Jouer.Y} click 1")
+            Threading.Thread.Sleep(1000)
+            Xdotool("search --name ""^Quarante"" windowfocus key F12")
             Threading.Thread.Sleep(1000)
             Xdotool($"mousemove {Annul.X} {Annul.Y} click 1")
             Threading.Thread.Sleep(500)
