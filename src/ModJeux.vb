@@ -894,8 +894,9 @@ Module ModJeux
                             Depart.Couleur = CartesColonnes(K + I, 1).Couleur
                             Depart.Pic = CartesColonnes(K + I, 1).Pic
                             Arrivee.NumCol = K
-                            CarteVisible = True
+                            ' The first gap-closing move starts its undo batch; the others follow it.
                             DeplaceCarte(CarteVisible)
+                            CarteVisible = True
                         End If
                     Next
 

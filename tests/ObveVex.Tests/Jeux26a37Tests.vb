@@ -124,7 +124,7 @@ Public Class Jeux26a37Tests
     End Sub
 
     <Fact>
-    Public Sub Monte_Carlo_deux_cartes_egales_voisines_s_ecartent_et_le_talon_resserre_et_complete()
+    Public Sub Monte_Carlo_deux_cartes_egales_voisines_s_ecartent_le_talon_resserre_et_complete_et_s_annule_sans_la_paire()
         Partie(37)
         Distribue()
         PoseSommet(1, 5, "T")
@@ -138,6 +138,15 @@ Public Class Jeux26a37Tests
         Clic(Sommet("T", 1))
         Assert.All(Enumerable.Range(1, 25), Sub(Colonne) Assert.Equal(1, NbCartesColonnes(Colonne)))
         Assert.Equal({25, 18}, {NbCartesTas(1), Place(Vingt).Item2})
+        VerifieLesPlaces()
+        ' The two cards dealt into the grid take two clicks to take back, the closing of the gaps a
+        ' third; the pair comes back only with the next one.
+        For Clics As Integer = 1 To 3
+            Annule()
+        Next
+        Assert.Equal({0, 0, 2, 27, 20}, {NbCartesColonnes(1), NbCartesColonnes(7), NbCartesPiles(1), NbCartesTas(1), Place(Vingt).Item2})
+        Annule()
+        Assert.Equal({1, 1, 0}, {NbCartesColonnes(1), NbCartesColonnes(7), NbCartesPiles(1)})
         VerifieLesPlaces()
     End Sub
 
