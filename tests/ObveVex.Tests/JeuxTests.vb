@@ -17,6 +17,7 @@ Public Class JeuxTests
         Distribue()
         Assert.False(Distribution)
         VerifieLesPlaces()
+        Assert.All(Fonds.Concat(Cartes.Skip(1)), Sub(C) Assert.InRange(C.Bottom, 0, T.ClientSize.Height))
         Dim Pic = JoueUnCoup()
         Assert.NotEqual(0, Pic)
         VerifieLesPlaces()
