@@ -27,7 +27,7 @@ Partial Class FenRegles
         '
         'TexteMessage
         '
-        Me.TexteMessage.Enabled = False
+        Me.TexteMessage.Enabled = True
         Me.TexteMessage.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TexteMessage.Location = New System.Drawing.Point(13, 13)
         Me.TexteMessage.Margin = New System.Windows.Forms.Padding(4)

@@ -19,9 +19,12 @@ Public Class FenReglesTests
         Dim F = Demarre("Reussite=11")
         Dim Texte As String = Nothing
         Dim Largeur As Integer
+        Dim Defile As Boolean
         RepondDialogue(Sub(D)
                            Dim R = CType(D, ObveVex.FenRegles)
                            Texte = R.TexteMessage.Text
+                           ' A click gives the box the focus, so that its text can be scrolled.
+                           Defile = R.TexteMessage.Focus()
                            R.Width = 300
                            Largeur = R.TexteMessage.Width
                            R.Close()
@@ -29,6 +32,7 @@ Public Class FenReglesTests
         Evenement(F.BtnRegles, "Click")
         Assert.StartsWith("Règles de la réussite FreeCell" & vbCrLf & vbCrLf & "Huit colonnes", Texte)
         Assert.Equal(463, Largeur)
+        Assert.True(Defile)
     End Sub
 
     <Fact>
