@@ -249,6 +249,7 @@ Friend Class FenTapis
 		' their proportions at any width. The image's own size is read, since Mono does not size an
 		' AutoSize picture that is on no form.
 		HauteurLargeur = PicTemp.Image.Height / PicTemp.Image.Width
+		PicTemp.Image.Dispose()
 		PicTemp.Dispose()
 		HauteurCarte = CInt(LargeurCarte * HauteurLargeur)
 		For iCpt As Integer = 0 To (NbPiles + NbTas - 1)
@@ -287,7 +288,7 @@ Friend Class FenTapis
 				' The window cannot stay maximized.
 				Me.WindowState = System.Windows.Forms.FormWindowState.Normal
 			Case System.Windows.Forms.FormWindowState.Minimized
-				Chrono.Enabled = Not Chrono.Enabled
+				Chrono.Enabled = False
 			Case System.Windows.Forms.FormWindowState.Normal
 				CalculsDimensions()
 				ModJeux.CoordCartes()
@@ -445,9 +446,9 @@ Friend Class FenTapis
 					End If
 				End If
 				
-				' Deplacement is set only after more than 20 pixels to the right or downwards
-				' since the press.
-				If (eventArgs.X - XDep > 20) Or (eventArgs.Y - YDep > 20) Then
+				' Deplacement is set only after more than 20 pixels in any direction since the
+				' press.
+				If (Math.Abs(eventArgs.X - XDep) > 20) Or (Math.Abs(eventArgs.Y - YDep) > 20) Then
 					Deplacement = True
 				End If
 			End If

@@ -1048,11 +1048,14 @@ Module ModObveVex
             Case "T", "K", "C", "P"
                 Rep = RepCartes
         End Select
+        Dim Ancienne As Image = Carte.Image
         Try
             Carte.Image = Image.FromFile(My.Computer.FileSystem.GetFiles(Rep, FileIO.SearchOption.SearchTopLevelOnly, TypeImg & Format(Valeur, "00") & ".*")(0))
         Catch
             Carte.Image = Nothing
         End Try
+        ' The image replaced is released, and its file with it.
+        If Ancienne IsNot Nothing Then Ancienne.Dispose()
     End Sub
 
     ''' <summary>
@@ -1260,7 +1263,7 @@ Module ModObveVex
         Do
             Texte = FichierHlp.ReadLine()
         Loop Until Texte = "R" & NumReuss & "-" & NumLangage
-        ReglesReuss = FichierHlp.ReadLine()   '1ère ligne du texte d'aide
+        ReglesReuss = FichierHlp.ReadLine() & vbCrLf   '1ère ligne du texte d'aide
         While Texte <> "²"
             Texte = FichierHlp.ReadLine()     'suivantes
             If Texte <> "²" Then
