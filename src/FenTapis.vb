@@ -509,7 +509,7 @@ Friend Class FenTapis
 		TempEcoule = 0
 	End Sub
 	
-	Private Sub Timer_RenamedTick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Chrono.Tick
+	Private Sub Chrono_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Chrono.Tick
 		TempEcoule = TempEcoule + 1
 		ModObveVex.MajTitre()
 	End Sub
