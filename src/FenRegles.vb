@@ -23,8 +23,8 @@ Partial Friend Class FenRegles
         Me.Dispose()
     End Sub
 
-    ' FenVersion_Load
-    Private Sub FenVersion_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+    ' FenRegles_Load
+    Private Sub FenRegles_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
         ' Largeur initiale de la fenêtre
         Largeur = Me.Width
@@ -37,8 +37,8 @@ Partial Friend Class FenRegles
 
     End Sub
 
-    ' FenVersion_Resize
-    Private Sub FenVersion_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    ' FenRegles_Resize
+    Private Sub FenRegles_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
 
         ' Ignorer ds l'initialisation
         If Init Then Exit Sub
