@@ -166,14 +166,14 @@ Partial Friend Class FenPrincipal
         Parametres = Split(My.Computer.FileSystem.ReadAllText(My.Application.Info.AssemblyName + ".prm"), vbCrLf)
 
         Dim ScoreReussitesStr() As String = Split(My.Computer.FileSystem.ReadAllText(My.Application.Info.AssemblyName + ".sco"), vbCrLf)
-        Dim TmpSRS() As String
+        Dim ChampsScore() As String
 
         For iCpt2 As Integer = 1 To 37
             ' Index 0 of the split text is the empty first line, so the game numbers 1 to 37 index
             ' the lines directly. Each line needs at least 8 numeric fields.
-            TmpSRS = Split(ScoreReussitesStr(iCpt2), "²")
+            ChampsScore = Split(ScoreReussitesStr(iCpt2), "²")
             For iCpt1 As Integer = 0 To 7
-                ScoresReuss(iCpt1, iCpt2) = CInt(TmpSRS(iCpt1))
+                ScoresReuss(iCpt1, iCpt2) = CInt(ChampsScore(iCpt1))
             Next
         Next iCpt2
 

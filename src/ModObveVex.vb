@@ -175,11 +175,11 @@ Module ModObveVex
     ''' </summary>
     Public Sub DeplaceColonne()
         Dim I As Integer, N As Integer, Dep As Integer
-        Dim Arr As Integer, Dec As Integer, NDars As Integer
+        Dim Arr As Integer, Dec As Integer, LigDep As Integer
         If Depart.Genre = "C" And Arrivee.Genre = "C" And Depart.NumLig < NbCartesColonnes(Depart.NumCol) Then
             Dep = Depart.NumCol
             Arr = Arrivee.NumCol
-            NDars = Depart.NumLig
+            LigDep = Depart.NumLig
             N = NbCartesColonnes(Dep)
             If Not (AnnulationEnCours Or Distribution) Then   '120507
                 If NbAnnulations > 0 Then
@@ -195,9 +195,9 @@ Module ModObveVex
                 End If
             End If
             ' Each pass moves the card at Depart.NumLig and then reloads Depart from the row
-            ' above. Rows NDars to N are cleared in turn, so the source ends with NDars - 1 cards.
+            ' above. Rows LigDep to N are cleared in turn, so the source ends with LigDep - 1 cards.
             ' The last reload reads the already empty row N + 1.
-            For I = NDars To N
+            For I = LigDep To N
                 ' The offset is taken before MonteColonne raises the count, as in DeplaceCarte.
                 Dec = CoordColonnes(Arr).Y + CalculDecalage(Arr, NbCartesColonnes(Arr))
                 Call MonteColonne(Arr)
@@ -246,12 +246,12 @@ Module ModObveVex
     ''' and Depart.Marque to that card as a side effect.
     ''' </summary>
     Public Sub RetourneCarte(ByRef Zone As String, ByRef Rang As Integer, ByRef Mode As Integer)
-        Dim Valcarte As Integer
+        Dim MarqueCarte As Integer
         Select Case Zone
             Case "T"
                 With CartesTas(Rang, NbCartesTas(Rang))
-                    Valcarte = .Marque
-                    If Mode <> Valcarte Then             '122507
+                    MarqueCarte = .Marque
+                    If Mode <> MarqueCarte Then          '122507
                         .Marque = Mode
                         Depart.Pic = .Pic
                         Call RetAffCarte(Mode, .Couleur, .Valeur)
@@ -260,8 +260,8 @@ Module ModObveVex
                 End With
             Case "P"
                 With CartesPiles(Rang, NbCartesPiles(Rang))
-                    Valcarte = .Marque
-                    If Mode <> Valcarte Then             '122507
+                    MarqueCarte = .Marque
+                    If Mode <> MarqueCarte Then          '122507
                         .Marque = Mode
                         Depart.Pic = .Pic
                         Call RetAffCarte(Mode, .Couleur, .Valeur)
@@ -270,8 +270,8 @@ Module ModObveVex
                 End With
             Case "C"
                 With CartesColonnes(Rang, NbCartesColonnes(Rang))
-                    Valcarte = .Marque
-                    If Mode <> Valcarte Then             '122507
+                    MarqueCarte = .Marque
+                    If Mode <> MarqueCarte Then          '122507
                         .Marque = Mode
                         Depart.Pic = .Pic
                         Call RetAffCarte(Mode, .Couleur, .Valeur)
@@ -280,7 +280,7 @@ Module ModObveVex
                 End With
         End Select
         If Not (AnnulationEnCours Or Distribution) Then   '120507
-            If NbAnnulations > 0 And (Mode <> Valcarte) Then   '122507
+            If NbAnnulations > 0 And (Mode <> MarqueCarte) Then   '122507
                 Call DecalageAnnule(True)
                 ' A flip is tagged "R" with Arr.Pic 0, the same flag a following move in a batch
                 ' gets. Dep.Marque keeps the face it had before, which is 1 - Mode.
