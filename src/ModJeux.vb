@@ -446,8 +446,6 @@ Module ModJeux
     Public Sub DistributionCartes()
         Dim I As Integer
         Dim J As Integer
-        Dim K As Integer
-        Dim CarteVisible As Boolean
 
         NbEnPiles = 0
         ' These are the defaults for every game. Only case 7 changes ValeurInitPile, and the
@@ -456,35 +454,28 @@ Module ModJeux
         Select Case NumReuss
             Case 1
                 For I = 1 To 4
-                    J = 1
-                    DistributionColonnes(J)
+                    DistributionColonnes(1)
                 Next
             Case 2
                 For I = 1 To 3
-                    J = 2
-                    DistributionColonnes(J)
+                    DistributionColonnes(2)
                 Next
-                J = 1
-                DistributionColonnes(J)
+                DistributionColonnes(1)
             Case 3, 4, 24, 33
                 For I = 1 To NbColonnes + 1
-                    J = 3
-                    DistributionColonnes(J)
+                    DistributionColonnes(3)
                 Next
             Case 5
-                J = 1
-                DistributionColonnes(J)
+                DistributionColonnes(1)
                 ' After the single deal, NbARanger is lowered by 4.
                 NbARanger = NbARanger - 4
             Case 6
                 For I = 1 To 5
-                    J = 1
-                    DistributionColonnes(J)
+                    DistributionColonnes(1)
                 Next
                 DistribueInit("P", 1, 1)
             Case 7
-                K = 1
-                DistributionColonnes(K)
+                DistributionColonnes(1)
                 DistribueInit("T", 3, 13)
                 DistribueInit("P", 1, 1)
                 ' The first foundation card dealt sets the starting rank. OkCarte case 7 then lets
@@ -492,21 +483,12 @@ Module ModJeux
                 ValeurInitPile = CartesPiles(1, 1).Valeur
             Case 8, 9
                 For I = 1 To 5
-                    K = 2
-                    DistributionColonnes(K)
+                    DistributionColonnes(2)
                 Next
-                K = 1
-                CarteVisible = True
-                DistribueCarte(K, CarteVisible)
-                K = 4
-                CarteVisible = True
-                DistribueCarte(K, CarteVisible)
-                K = 7
-                CarteVisible = True
-                DistribueCarte(K, CarteVisible)
-                K = 10
-                CarteVisible = True
-                DistribueCarte(K, CarteVisible)
+                DistribueCarte(1, True)
+                DistribueCarte(4, True)
+                DistribueCarte(7, True)
+                DistribueCarte(10, True)
                 ' After the five rounds and the four extra cards on columns 1, 4, 7 and 10,
                 ' RetourneCarte is applied to row 1 of all ten columns.
                 For I = 1 To 10
@@ -516,126 +498,101 @@ Module ModJeux
                 DistributionFigures()
             Case 11, 23
                 For I = 1 To 6
-                    K = 1
-                    DistributionColonnes(K)
+                    DistributionColonnes(1)
                 Next
                 For I = 1 To 4
-                    CarteVisible = True
-                    DistribueCarte(I, CarteVisible)
+                    DistribueCarte(I, True)
                     RetourneCarte("C", I, 1)
                 Next
             Case 12
                 For I = 1 To 4
-                    CarteVisible = True
-                    DistribueCarte(I, CarteVisible)
+                    DistribueCarte(I, True)
                     RetourneCarte("C", I, 1)
                 Next
             Case 13
                 For I = 1 To 6
-                    K = 1
-                    DistributionColonnes(K)
+                    DistributionColonnes(1)
                 Next
                 For I = 1 To 4
                     DistribueInit("P", I, 1)
                 Next
             Case 14
                 For I = 1 To 6
-                    K = 1
-                    DistributionColonnes(K)
+                    DistributionColonnes(1)
                 Next
                 For I = 5 To 8
                     DistribueInit("T", I, 1)
                 Next
             Case 15
                 For I = 1 To 8
-                    K = 1
-                    DistributionColonnes(K)
+                    DistributionColonnes(1)
                 Next
             Case 16
                 For I = 1 To 5
-                    K = 1
-                    DistributionColonnes(K)
+                    DistributionColonnes(1)
                 Next
                 For I = 2 To 3
                     DistribueInit("T", I, 1)
                 Next
             Case 17
                 For I = 1 To NbColonnes
-                    K = 3
-                    DistributionColonnes(K)
+                    DistributionColonnes(3)
                 Next
                 For I = 1 To 4
                     ' For four rounds, columns 2 to NbColonnes each get a card; column 1 gets
                     ' none.
                     For J = 2 To NbColonnes
-                        CarteVisible = True
-                        DistribueCarte(J, CarteVisible)
+                        DistribueCarte(J, True)
                         RetourneCarte("C", J, 1)
                     Next
                 Next
             Case 18
                 For I = 1 To NbColonnes
-                    CarteVisible = True
-                    DistribueCarte(I, CarteVisible)
-                    CarteVisible = True
-                    DistribueCarte(I, CarteVisible)
+                    DistribueCarte(I, True)
+                    DistribueCarte(I, True)
                     RetourneCarte("C", I, 1)
                 Next
             ' The call order matters here: two rounds with 2, then one with 1.
             Case 19
-                K = 2
-                DistributionColonnes(K)
-                K = 2
-                DistributionColonnes(K)
-                K = 1
-                DistributionColonnes(K)
+                DistributionColonnes(2)
+                DistributionColonnes(2)
+                DistributionColonnes(1)
             Case 20
-                K = 1
-                DistributionColonnes(K)
+                DistributionColonnes(1)
             Case 21, 22
                 For I = 1 To 4
                     DistribueInit("P", I, 1)
                 Next
-                K = 2
-                DistributionColonnes(K)
-                K = 2
-                DistributionColonnes(K)
-                K = 1
-                DistributionColonnes(K)
+                DistributionColonnes(2)
+                DistributionColonnes(2)
+                DistributionColonnes(1)
             Case 25
                 For I = 1 To 4
                     DistribueInit("P", I, 1)
                 Next
                 For I = 1 To 6
-                    K = 1
-                    DistributionColonnes(K)
+                    DistributionColonnes(1)
                 Next
             Case 26 To 28
                 For I = 1 To 2
-                    K = 2
-                    DistributionColonnes(K)
+                    DistributionColonnes(2)
                 Next
-                K = 1
-                DistributionColonnes(K)
+                DistributionColonnes(1)
             Case 29
-                K = 2
-                DistributionColonnes(K)
+                DistributionColonnes(2)
                 For I = 1 To 5
-                    K = 1
-                    DistributionColonnes(K)
+                    DistributionColonnes(1)
                 Next
             Case 30
                 For I = 1 To 3
                     DistribueInit("P", I, 1)
                 Next
                 For I = 1 To 7
-                    K = 1
-                    DistributionColonnes(K)
+                    DistributionColonnes(1)
                 Next
             Case 31
                 For I = 1 To 5
-                    K = 1
-                    DistributionColonnes(K)
+                    DistributionColonnes(1)
                 Next
                 DistribueInit("P", 1, 1)
             Case 32
@@ -670,8 +627,7 @@ Module ModJeux
                 Next
             Case 35
                 For I = 1 To 7
-                    K = 1
-                    DistributionColonnes(K)
+                    DistributionColonnes(1)
                 Next
                 For I = 1 To NbPiles
                     DistribueInit("P", I, 1)
@@ -707,28 +663,24 @@ Module ModJeux
         Dim I As Integer
         Dim K As Integer
         Dim ArriveeTemp As TypePlace
-        Dim CarteVisible As Boolean
+        Dim AnnuleMultiple As Boolean
 
         Select Case NumReuss
             Case 11, 13, 14, 16, 23, 34, 35
-                CarteVisible = False
-                DeplaceCarte(CarteVisible)
+                DeplaceCarte(False)
             Case 6, 31
-                CarteVisible = False
-                DeplaceCarte(CarteVisible)
+                DeplaceCarte(False)
                 ' After a card leaves tas 1, RetourneCarte is applied to pile 1.
                 If Depart.NumCol = 1 And Depart.Genre = "T" Then
                     RetourneCarte("P", 1, 1)
                 End If
             Case 36
-                CarteVisible = False
-                DeplaceCarte(CarteVisible)
+                DeplaceCarte(False)
                 If Depart.NumCol = 1 And Depart.Genre = "T" Then
                     RetourneCarte("T", 1, 1)
                 End If
             Case 1
-                CarteVisible = False
-                DeplaceCarte(CarteVisible)
+                DeplaceCarte(False)
                 If Depart.NumCol = 1 And Depart.Genre = "T" Then
                     ' After a card leaves tas 1, RetourneCarte is applied to tas 2.
                     RetourneCarte("T", 2, 1)
@@ -781,14 +733,12 @@ Module ModJeux
                 ArriveeTemp = Arrivee
                 Arrivee.Genre = "P"
                 Arrivee.NumCol = 1
-                CarteVisible = False
-                DeplaceCarte(CarteVisible)
+                DeplaceCarte(False)
                 Depart = ArriveeTemp
                 ' ArriveeTemp is a place record, so the picture of the second card is fetched
                 ' again from the board before it is moved.
                 Depart.Pic = CartesColonnes(Depart.NumCol, Depart.NumLig).Pic
-                CarteVisible = True
-                DeplaceCarte(CarteVisible)
+                DeplaceCarte(True)
             Case 5
                 If Depart.NumCol = 1 And Depart.Genre = "T" Then
                     DistributionColonnes(1)
@@ -800,8 +750,7 @@ Module ModJeux
                         Arrivee.NumCol = 1
                         Arrivee.NumLig = 255
                     End If
-                    CarteVisible = False
-                    DeplaceCarte(CarteVisible)
+                    DeplaceCarte(False)
                 End If
             Case 10
                 If Depart.NumCol = 1 And Depart.Genre = "T" Then
@@ -815,8 +764,7 @@ Module ModJeux
                         ArriveeTemp = Arrivee
                         Arrivee.Genre = "P"
                         Arrivee.NumCol = 1
-                        CarteVisible = False
-                        DeplaceCarte(CarteVisible)
+                        DeplaceCarte(False)
                         Depart = ArriveeTemp
                         ' Here the second card's picture is read from row 1 of its column or pile,
                         ' not from Depart.NumLig.
@@ -825,23 +773,19 @@ Module ModJeux
                         Else
                             Depart.Pic = CartesPiles(Depart.NumCol, 1).Pic
                         End If
-                        CarteVisible = True
-                        DeplaceCarte(CarteVisible)
+                        DeplaceCarte(True)
                     Else
-                        CarteVisible = False
-                        DeplaceCarte(CarteVisible)
+                        DeplaceCarte(False)
                     End If
                 End If
             Case 12
                 If Depart.NumCol = 1 And Depart.Genre = "T" Then
-                    ' A stock click deals one card to each of the four columns. Column 1 is dealt
-                    ' with CarteVisible False and the others with True.
-                    CarteVisible = False
-                    DistribueCarte(1, CarteVisible)
+                    ' A stock click deals one card to each of the four columns. Column 1 starts
+                    ' the undo batch and the others follow it.
+                    DistribueCarte(1, False)
                     RetourneCarte("C", 1, 1)
                     For I = 2 To 4
-                        CarteVisible = True
-                        DistribueCarte(I, CarteVisible)
+                        DistribueCarte(I, True)
                         RetourneCarte("C", I, 1)
                     Next
                 Else
@@ -853,8 +797,7 @@ Module ModJeux
                 End If
             Case 15
                 If Depart.NumCol = 1 And Depart.Genre = "T" Then
-                    CarteVisible = False
-                    DistribueCarte(1, CarteVisible)
+                    DistribueCarte(1, False)
                     RetourneCarte("C", 1, 1)
                 Else
                     DeplaceColonne()
@@ -895,8 +838,8 @@ Module ModJeux
                             Depart.Pic = CartesColonnes(K + I, 1).Pic
                             Arrivee.NumCol = K
                             ' The first gap-closing move starts its undo batch; the others follow it.
-                            DeplaceCarte(CarteVisible)
-                            CarteVisible = True
+                            DeplaceCarte(AnnuleMultiple)
+                            AnnuleMultiple = True
                         End If
                     Next
 
@@ -916,12 +859,10 @@ Module ModJeux
                     ArriveeTemp = Arrivee
                     Arrivee.Genre = "P"
                     Arrivee.NumCol = 1
-                    CarteVisible = False
-                    DeplaceCarte(CarteVisible)
+                    DeplaceCarte(False)
                     Depart = ArriveeTemp
                     Depart.Pic = CartesColonnes(Depart.NumCol, Depart.NumLig).Pic
-                    CarteVisible = True
-                    DeplaceCarte(CarteVisible)
+                    DeplaceCarte(True)
                 End If
         End Select
     End Sub
@@ -1193,7 +1134,6 @@ Module ModJeux
     Public Sub CherchePlace()
         Dim OkArr As Boolean
         Dim J As Integer
-        Dim CarteVisible As Boolean
 
         ' Genre "V" is the "no target found" marker. Every branch below that finds nothing leaves
         ' it in place, so callers can tell a failed search from a real target.
@@ -1201,8 +1141,7 @@ Module ModJeux
 
         Select Case NumReuss
             Case 1
-                CarteVisible = False
-                OkArr = CherchePile(CarteVisible)
+                OkArr = CherchePile(False)
                 J = 0
                 ' J is incremented before the test, so when the loop ends J is the matched column.
                 ' The target is written once, on the pass that sets OkArr.
@@ -1245,8 +1184,7 @@ Module ModJeux
                     End If
                 Loop
             Case 3, 4, 24
-                CarteVisible = False
-                OkArr = CherchePile(CarteVisible)
+                OkArr = CherchePile(False)
                 J = 0
                 Do While OkArr = False And J < NbColonnes
                     J = J + 1
@@ -1322,8 +1260,7 @@ Module ModJeux
                     Arrivee.NumLig = 0
                 End If
             Case 7
-                CarteVisible = False
-                OkArr = CherchePile(CarteVisible)
+                OkArr = CherchePile(False)
                 J = 0
                 Do While OkArr = False And J < NbColonnes
                     J = J + 1
@@ -1460,8 +1397,7 @@ Module ModJeux
                         End If
                 End Select
             Case 11
-                CarteVisible = False
-                OkArr = CherchePile(CarteVisible)
+                OkArr = CherchePile(False)
                 J = 0
                 Do While OkArr = False And J < NbColonnes
                     J = J + 1
@@ -1567,8 +1503,7 @@ Module ModJeux
                 Select Case Depart.Genre
                     Case "T" : Arrivee.Genre = "C"
                     Case "C"
-                        CarteVisible = False
-                        OkArr = CherchePile(CarteVisible)
+                        OkArr = CherchePile(False)
                         J = 0
                         Do While OkArr = False And J < NbColonnes
                             J = J + 1
@@ -1651,8 +1586,7 @@ Module ModJeux
                 Select Case Depart.Genre
                     Case "T" : Arrivee.Genre = "C"
                     Case "C"
-                        CarteVisible = False
-                        OkArr = CherchePile(CarteVisible)
+                        OkArr = CherchePile(False)
                         J = 0
                         Do While OkArr = False And J < NbColonnes
                             J = J + 1
@@ -1672,8 +1606,7 @@ Module ModJeux
                 Select Case Depart.Genre
                     Case "T" : Arrivee.Genre = "C"
                     Case "C"
-                        CarteVisible = False
-                        OkArr = CherchePile(CarteVisible)
+                        OkArr = CherchePile(False)
                         J = 0
                         Do While OkArr = False And J < NbColonnes
                             J = J + 1
@@ -1692,8 +1625,7 @@ Module ModJeux
                         Loop
                 End Select
             Case 21, 22
-                CarteVisible = False
-                OkArr = CherchePile(CarteVisible)
+                OkArr = CherchePile(False)
                 J = 0
                 Do While OkArr = False And J < NbColonnes
                     J = J + 1
@@ -1718,8 +1650,7 @@ Module ModJeux
                     Arrivee.NumLig = 0
                 End If
             Case 23
-                CarteVisible = False
-                OkArr = CherchePile(CarteVisible)
+                OkArr = CherchePile(False)
                 J = 0
                 Do While OkArr = False And J < NbColonnes
                     J = J + 1
@@ -1841,8 +1772,7 @@ Module ModJeux
                         End If
                 End Select
             Case 30
-                CarteVisible = False
-                OkArr = CherchePile(CarteVisible)
+                OkArr = CherchePile(False)
                 J = 0
                 Do While OkArr = False And J < NbColonnes
                     J = J + 1
@@ -1937,8 +1867,7 @@ Module ModJeux
                         End If
                 End Select
             Case 34
-                CarteVisible = False
-                OkArr = CherchePile(CarteVisible)
+                OkArr = CherchePile(False)
             Case 35
                 Select Case Depart.Genre
                     Case "T", "C"

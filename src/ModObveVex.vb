@@ -567,9 +567,7 @@ Module ModObveVex
     ''' </summary>
     Public Sub InitFondTas()
         Dim I As Integer
-        Dim IMax As Integer
-        IMax = NbTas
-        For I = 1 To IMax
+        For I = 1 To NbTas
             Call AfficheFond(I - 1, CoordTas(I).X, CoordTas(I).Y, 3)
             TxtNbr(I - 1).Top = CoordTas(I).Y + HauteurCarte
             TxtNbr(I - 1).Visible = CompteursTas And FenPrincipal.ChkCompteurs.Checked
@@ -580,9 +578,7 @@ Module ModObveVex
 
     Public Sub InitPiles()
         Dim I As Integer
-        Dim IMax As Integer
-        IMax = NbPiles
-        For I = 1 To IMax
+        For I = 1 To NbPiles
             Call AfficheFond(I + NbTas - 1, CoordPiles(I).X, CoordPiles(I).Y, 2)
             TxtNbr(I + NbTas - 1).Top = CoordPiles(I).Y + HauteurCarte
             TxtNbr(I + NbTas - 1).Visible = CompteursPiles And FenPrincipal.ChkCompteurs.Checked
@@ -593,9 +589,7 @@ Module ModObveVex
 
     Public Sub InitColonnes()
         Dim I As Integer
-        Dim IMax As Integer
-        IMax = NbColonnes
-        For I = 1 To IMax
+        For I = 1 To NbColonnes
             Call AfficheFond(I + NbPiles + NbTas - 1, CoordColonnes(I).X, CoordColonnes(I).Y, 1)
         Next I
     End Sub
