@@ -78,7 +78,7 @@ Partial Friend Class FenPrincipal
 
         ' Msg begins with a line break, so the file's first line is empty and line n holds game n.
         ' Each line has 8 score fields followed by "²", then the game name, e.g. "3²1²…²Name".
-        For iCpt2 As Integer = 1 To 37
+        For iCpt2 As Integer = 1 To NbReussites
             Msg += vbCrLf
             For iCpt1 As Integer = 0 To 7
                 Msg += ScoresReuss(iCpt1, iCpt2) & "²"
@@ -105,7 +105,7 @@ Partial Friend Class FenPrincipal
         Select Case MsgBox(TxtMsg("EffStats"), MsgBoxStyle.YesNoCancel)
 
             Case MsgBoxResult.Yes
-                For iCpt1 As Integer = 1 To 37
+                For iCpt1 As Integer = 1 To NbReussites
                     ScoresReuss(0, iCpt1) = 0
                     ScoresReuss(1, iCpt1) = 0
                     ScoresReuss(2, iCpt1) = 0
@@ -168,7 +168,7 @@ Partial Friend Class FenPrincipal
         Dim ScoreReussitesStr() As String = Split(My.Computer.FileSystem.ReadAllText(My.Application.Info.AssemblyName + ".sco"), vbCrLf)
         Dim ChampsScore() As String
 
-        For iCpt2 As Integer = 1 To 37
+        For iCpt2 As Integer = 1 To NbReussites
             ' Index 0 of the split text is the empty first line, so the game numbers 1 to 37 index
             ' the lines directly. Each line needs at least 8 numeric fields.
             ChampsScore = Split(ScoreReussitesStr(iCpt2), "²")
@@ -205,7 +205,7 @@ Partial Friend Class FenPrincipal
 
         ' 37 placeholder rows, each with 8 subitems so all 9 columns exist, are filled in by
         ' MajListeReuss.
-        For i As Integer = 0 To 36
+        For i As Integer = 0 To NbReussites - 1
             NouvItem = LstReuss.Items.Add("*")
             NouvItem.SubItems.Insert(1, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, "0"))
             NouvItem.SubItems.Insert(2, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, "0"))
@@ -273,7 +273,7 @@ Partial Friend Class FenPrincipal
 #Region "Modifier"
     Private Sub AffichageLabels()
 
-        Text = CStr(37) & " " & TxtMsg("Reussites")
+        Text = NbReussites & " " & TxtMsg("Reussites")
 
         ChkAnnulation.Text = TxtMsg("Annul")
         ChkCompteurs.Text = TxtMsg("Compteurs")
@@ -339,7 +339,7 @@ Partial Friend Class FenPrincipal
         ' CheckedChanged too: under Mono, setting Checked from the saved setting raises only that.
         If ChkAnnulation.Checked Then
             ' 255 when undo is allowed, 0 when it is not.
-            NbAnnulations = 255
+            NbAnnulations = MaxAnnulations
         Else
             NbAnnulations = 0
         End If

@@ -3,11 +3,11 @@ Module ModObveVex
     ''' <summary>
     ''' Indexed by score row and variant number 1 to 37.
     ''' </summary>
-    Public ScoresReuss(7, 37) As Integer
+    Public ScoresReuss(7, NbReussites) As Integer
     ''' <summary>
     ''' Undo history, with the newest entry in Annule(1).
     ''' </summary>
-    Public Annule(255) As TypeAnnule
+    Public Annule(MaxAnnulations) As TypeAnnule
     ''' <summary>
     ''' The second index is the row, from 1 up to the matching count.
     ''' </summary>
@@ -356,7 +356,7 @@ Module ModObveVex
     Public Sub ActiveNumReussite()
         Dim I As Integer
         With FenPrincipal
-            For I = 0 To 36
+            For I = 0 To NbReussites - 1
                 If CInt(.LstReuss.Items(I).SubItems(1).Text) = NumReuss Then
                     .LstReuss.Items(I).Selected = True
                     Exit For
