@@ -51,13 +51,13 @@ Friend Class FenTapis
 		NbColonnes = CInt(Colonnes(5))
 		NbCouleurs = CInt(Colonnes(6))
 		ModObveVex.Redistribution = CInt(Colonnes(7))
-		ModObveVex.CompteursTas = ((Colonnes(8) = "1"))
-		ModObveVex.CompteursPiles = ((Colonnes(9) = "1"))
-		ModObveVex.AsPlusFort = ((Colonnes(10) = "1"))
-		ModObveVex.Circulaire = ((Colonnes(11) = "1"))
-		ModObveVex.DeplacementColonne = ((Colonnes(12) = "1"))
-		ModObveVex.ColonneZero = ((Colonnes(13) = "1"))
-		ModObveVex.DistribAs = ((Colonnes(14) = "1"))
+		ModObveVex.CompteursTas = (Colonnes(8) = "1")
+		ModObveVex.CompteursPiles = (Colonnes(9) = "1")
+		ModObveVex.AsPlusFort = (Colonnes(10) = "1")
+		ModObveVex.Circulaire = (Colonnes(11) = "1")
+		ModObveVex.DeplacementColonne = (Colonnes(12) = "1")
+		ModObveVex.ColonneZero = (Colonnes(13) = "1")
+		ModObveVex.DistribAs = (Colonnes(14) = "1")
 		
 		ModObveVex.NbARanger = NbJeux * NbCartesParJeux
 		' A column or pile holds at most 52 cards and a stock at most 104.
@@ -140,7 +140,7 @@ Friend Class FenTapis
 				JeuOrdre(iCoul + Lig * 3 + Autre).Couleur = "P"
 			Next iCoul 
 		Next Autre 
-		ReDim Cartes((NbCartesTas(1)))
+		ReDim Cartes(NbCartesTas(1))
 		
 		If DistribAs Then
 			For Col = 1 To NbJeux * 4

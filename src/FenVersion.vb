@@ -85,7 +85,7 @@ Friend Class FenVersion
             Me.LblProduit.Text = .ProductName
 
             ' Shows Major.Minor.Build only, e.g. "V 2.1.5"; the revision number is dropped.
-            Me.LblVersion.Text = "V " & CStr((.Version.Major)) & "." & CStr((.Version.Minor)) & "." & CStr((.Version.Build))
+            Me.LblVersion.Text = "V " & CStr(.Version.Major) & "." & CStr(.Version.Minor) & "." & CStr(.Version.Build)
 
             '-----
 
